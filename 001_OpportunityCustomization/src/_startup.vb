@@ -5,6 +5,7 @@ Imports System
 Imports System.Windows.Forms
 
 Public Class _Startup
+    Implements Microsoft.VisualBasic.CompilerServices.IVbHost, System.Windows.Forms.IWin32Window
     Public m_pSite As IVsaSite
     Public m_strTitle As String
 
@@ -33,9 +34,10 @@ Public Class _Startup
     End Sub
 
     Public Sub PushVBHostIntoLibrary()
+        Microsoft.VisualBasic.CompilerServices.HostServices.VBHost = Me
     End Sub
 
-    Public Function GetParentWindow() As System.Windows.Forms.IWin32Window
+    Public Function GetParentWindow() As System.Windows.Forms.IWin32Window Implements Microsoft.VisualBasic.CompilerServices.IVbHost.GetParentWindow
 
         ' With no handle set there is no owner window, so callers get Nothing.
         If Not m_Handle.Equals(IntPtr.Zero) Then
@@ -46,13 +48,13 @@ Public Class _Startup
 
     End Function
 
-    Public Function GetWindowTitle() As String
+    Public Function GetWindowTitle() As String Implements Microsoft.VisualBasic.CompilerServices.IVbHost.GetWindowTitle
 
         Return m_strTitle
 
     End Function
 
-    Public ReadOnly Property Handle() As IntPtr
+    Public ReadOnly Property Handle() As IntPtr Implements System.Windows.Forms.IWin32Window.Handle
 
         Get
             Return m_Handle
@@ -101,9 +103,9 @@ Public Class _Startup
             End If
         End If
 
-        ShutdownHelper()
-
         If Not m_OpportunityCustomization Is Nothing Then m_OpportunityCustomization.HostObject = Nothing
+
+        ShutdownHelper()
 
         Return
 
