@@ -3,8 +3,9 @@
 Namespace Microsoft.Vsa.Hosting
 
     Public Class Runtime
-        ' Loaded customizations by engine name and moniker, shared by all Runtime objects.
-        Private Shared ReadOnly Cache As New Dictionary(Of String, System.Reflection.Assembly)
+        ' The loaded customizations' _Startup classes by engine name and moniker, shared by all
+        ' Runtime objects.
+        Private Shared ReadOnly Cache As New Dictionary(Of String, Type)
         Private ReadOnly m_Key As String
         Private m_Startup As Object
 
@@ -13,14 +14,15 @@ Namespace Microsoft.Vsa.Hosting
         End Sub
 
         Public Sub Startup(ByVal site As IVsaSite, ByVal assemblyPath As String)
-            Dim code As System.Reflection.Assembly = Nothing
+            Dim startupClass As Type = Nothing
             SyncLock Cache
-                If Not Cache.TryGetValue(m_Key, code) Then
-                    code = System.Reflection.Assembly.Load(IO.File.ReadAllBytes(assemblyPath))
-                    Cache(m_Key) = code
+                If Not Cache.TryGetValue(m_Key, startupClass) Then
+                    Dim code = System.Reflection.Assembly.Load(IO.File.ReadAllBytes(assemblyPath))
+                    startupClass = Array.Find(code.GetTypes(), Function(t) t.Name = "_Startup")
+                    Cache(m_Key) = startupClass
                 End If
             End SyncLock
-            m_Startup = Activator.CreateInstance(Array.Find(code.GetTypes(), Function(t) t.Name = "_Startup"))
+            m_Startup = Activator.CreateInstance(startupClass)
             m_Startup.SetSite(site)
             m_Startup.Startup()
         End Sub
