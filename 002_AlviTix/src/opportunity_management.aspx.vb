@@ -25,22 +25,14 @@ Public Class opportunity_management
 		rretval = True
 		errorstring = ""
 
-		Dim content As System.Web.UI.HtmlControls.HtmlContainerControl
+		Me.ErrorTagID.InnerHtml = ""
 
-		' HtmlGenericControl derives from HtmlContainerControl, so these casts always succeed.
-		content = CType(Me.ErrorTagID, System.Web.UI.HtmlControls.HtmlContainerControl)
-		content.InnerHtml = ""
-
-		content = CType(Me.dtitle, System.Web.UI.HtmlControls.HtmlContainerControl)
-		content.InnerHtml = "Comments"
-		content = CType(Me.CCType, System.Web.UI.HtmlControls.HtmlContainerControl)
-		content.InnerHtml = "Account Level"
-		content = CType(Me.Revenuetag, System.Web.UI.HtmlControls.HtmlContainerControl)
-		content.InnerHtml = "Revenue"
+		Me.dtitle.InnerHtml = "Comments"
+		Me.CCType.InnerHtml = "Account Level"
+		Me.Revenuetag.InnerHtml = "Revenue"
 		' This runs before posted data is loaded, so a submitted description still replaces this
 		' blank.
-		content = CType(Me.Description, System.Web.UI.HtmlControls.HtmlContainerControl)
-		content.InnerHtml = " "
+		Me.Description.InnerHtml = " "
 	End Sub
 
 #End Region
@@ -76,14 +68,14 @@ Public Class opportunity_management
 		' An empty ErrorMsg means Revenue was accepted. Messages for the other fields are never
 		' read here.
 		If (oppty.OpportunityFields("Revenue").ErrorMsg = "") Then
-			CType(Me.Revenuetag, System.Web.UI.HtmlControls.HtmlContainerControl).InnerHtml = "Revenue"
-			CType(Me.ErrorTagID, System.Web.UI.HtmlControls.HtmlContainerControl).InnerHtml = ""
+			Me.Revenuetag.InnerHtml = "Revenue"
+			Me.ErrorTagID.InnerHtml = ""
 		Else
-			CType(Me.Revenuetag, System.Web.UI.HtmlControls.HtmlContainerControl).InnerHtml = "&nbsp;&nbsp;<i><font color=#FF0000>Revenue</font></i>"
+			Me.Revenuetag.InnerHtml = "&nbsp;&nbsp;<i><font color=#FF0000>Revenue</font></i>"
 			errorstring = oppty.OpportunityFields("Revenue").ErrorMsg & " "
 			' The message sits between two notice icons in a centred row 460 pixels wide (30 + 400
 			' + 30).
-			CType(Me.ErrorTagID, System.Web.UI.HtmlControls.HtmlContainerControl).InnerHtml = "<table align=center border=0 cellspacing=0 cellpadding=0><tr><td width=30 align=center><img src=images/notice.gif></td><td width=400 align=center><i><b><font size=2 face=arial color=#FF0000>" & errorstring & "</font></b></i></td><td width=30 align=center><img src=images/notice.gif></td></tr></table><br>"
+			Me.ErrorTagID.InnerHtml = "<table align=center border=0 cellspacing=0 cellpadding=0><tr><td width=30 align=center><img src=images/notice.gif></td><td width=400 align=center><i><b><font size=2 face=arial color=#FF0000>" & errorstring & "</font></b></i></td><td width=30 align=center><img src=images/notice.gif></td></tr></table><br>"
 		End If
 
 		oppty = Nothing
