@@ -22,7 +22,7 @@ Public Class opportunity_management
 		'Do not modify it using the code editor.
 		InitializeComponent()
 
-		rretval = True
+		retval = True
 		errorstring = ""
 
 		Me.ErrorTagID.InnerHtml = ""
@@ -40,7 +40,7 @@ Public Class opportunity_management
 	Private components As System.ComponentModel.IContainer
 
 	'Page members
-	Dim rretval As Boolean
+	Dim retval As Boolean
 	Dim errorstring As String
 
 	Protected WithEvents CCType As System.Web.UI.HtmlControls.HtmlGenericControl
